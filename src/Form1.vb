@@ -203,7 +203,7 @@ L1:
 
     End Sub
 
-    Private Sub lv_List_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub lv_List_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lv_List.KeyDown
         If e.KeyCode = Keys.ShiftKey Then
             MsgBox("No shift key!")
         End If
