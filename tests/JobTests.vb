@@ -60,12 +60,18 @@ Public Class JobTests
         GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
     End Sub
 
-    Private Shared Function Search(word As String) As ListViewItem()
+    ' The program's main window, shown, so it has loaded the ini.
+    Private Shared Function Shown() As WindowsApplication1.Form1
         Program.Forms.Form1.Show()
-        Program.Forms.Form1.txtFind.Text = word
-        Program.Forms.Form1.btnFind.PerformClick()
-        WaitFor(Function() Program.Forms.Form1.lblMsg.Text = "done.")
-        Return Program.Forms.Form1.lv_List.Items.Cast(Of ListViewItem).ToArray()
+        Return Program.Forms.Form1
+    End Function
+
+    Private Shared Function Search(word As String) As ListViewItem()
+        Dim f = Shown()
+        f.txtFind.Text = word
+        f.btnFind.PerformClick()
+        WaitFor(Function() f.lblMsg.Text = "done.")
+        Return f.lv_List.Items.Cast(Of ListViewItem).ToArray()
     End Function
 
     Private Shared Function Row(item As ListViewItem) As String
@@ -99,8 +105,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub SearchChecksWordAndFolder()
-        Dim f = Program.Forms.Form1
-        f.Show()
+        Dim f = Shown()
         f.txtFind.Text = ""
         Assert.Equal("fill in the text box.", Answer(AddressOf f.btnFind.PerformClick))
         f.txtFind.Text = "needle"
@@ -116,15 +121,13 @@ Public Class JobTests
 
     <Fact>
     Public Sub CaseSensitiveSearchKeepsOnlySameCase()
-        Program.Forms.Form1.Show()
-        Program.Forms.Form1.chkDistinguish.Checked = True
+        Shown().chkDistinguish.Checked = True
         Assert.Equal({"3|    needle tab"}, Search("needle").Select(Function(i) i.SubItems(2).Text & "|" & i.SubItems(3).Text))
     End Sub
 
     <Fact>
     Public Sub FolderDialogOkSetsFolderCancelKeepsIt()
-        Dim f = Program.Forms.Form1
-        f.Show()
+        Dim f = Shown()
         f.fbd.SelectedPath = Path.Combine(Dir, "sub")
         Answer(AddressOf f.btnPath.PerformClick)
         Assert.Equal(Dir, f.txtPath.Text)
@@ -134,7 +137,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub DoubleClickOpensEditorOrConfiguration()
-        Dim f = Program.Forms.Form1
+        Dim f = Shown()
         Clipboard.SetText("other")
         Dim found = Search("NEEDLE").First(Function(i) i.Text = "b.txt")
         found.Focused = True
@@ -149,8 +152,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub ConfigurationSavesEditorOnlyOnSave()
-        Dim f = Program.Forms.Form1
-        f.Show()
+        Dim f = Shown()
         f.EditPath = "ed"
         f.btnConf.PerformClick()
         Dim conf = Program.Forms.Form2
@@ -168,15 +170,14 @@ Public Class JobTests
 
     <Fact>
     Public Sub ClosingKeepsSettingsForNextStart()
-        Dim f = Program.Forms.Form1
-        f.Show()
+        Dim f = Shown()
         f.txtPath.Text = "kept"
         f.EditPath = "editor"
         f.chkDistinguish.Checked = True
         f.Close()
         Assert.Equal("kept" & vbTab & "editor" & vbTab & "distinguish" & vbCrLf, File.ReadAllText(Ini))
-        Program.Forms.Form1.Show()
-        Assert.Equal("kept|editor|True", String.Join("|", Program.Forms.Form1.txtPath.Text, Program.Forms.Form1.EditPath, Program.Forms.Form1.chkDistinguish.Checked))
+        f = Shown()
+        Assert.Equal("kept|editor|True", String.Join("|", f.txtPath.Text, f.EditPath, f.chkDistinguish.Checked))
     End Sub
 
     <Fact>
@@ -197,8 +198,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub ShiftInListWarns()
-        Dim f = Program.Forms.Form1
-        f.Show()
+        Dim f = Shown()
         Assert.Equal("No shift key!", Answer(Sub() Raise(f.lv_List, "OnKeyDown", New KeyEventArgs(Keys.ShiftKey Or Keys.Shift))))
         Assert.Null(Answer(Sub() Raise(f.lv_List, "OnKeyDown", New KeyEventArgs(Keys.A))))
     End Sub
