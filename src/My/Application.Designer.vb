@@ -1,7 +1,3 @@
-Option Strict On
-Option Explicit On
-
-
 Namespace My
 
     'The application's settings: the program ends when its main form, Form1, closes.
