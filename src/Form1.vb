@@ -11,13 +11,14 @@ Public Class Form1
     'ダブルクリックでファイルを開く
     Private Sub lv_List_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lv_List.DoubleClick
         On Error GoTo L0
+        If lv_List.FocusedItem Is Nothing Then Exit Sub
 
         ' Editor path, then the full path from the second column in quotes, so a path with spaces
         ' stays one argument.
         Shell(EditPath & " """ & lv_List.FocusedItem.SubItems(1).Text & """", AppWinStyle.MinimizedFocus)
 
-        ' Puts the word on the clipboard so it can be pasted into the editor's own search.
-        Clipboard.SetText(txtFind.Text)
+        ' Puts the word, if any, on the clipboard so it can be pasted into the editor's own search.
+        If txtFind.Text <> "" Then Clipboard.SetText(txtFind.Text)
 
         Exit Sub
 L0:
@@ -137,21 +138,24 @@ L1:
         lblMsg.Text = ""
 
         'ファイルから設定読み込み
-        Dim f As Integer = FreeFile()
-        FileOpen(f, Application.StartupPath & "\GUIFind.ini", OpenMode.Input)
-        Dim lineData As String
-        Dim aryLine As String()
-        Do Until EOF(1)
-            lineData = LineInput(f)
-            aryLine = Split(lineData, vbTab)
-        Loop
-        FileClose(1)
-        ' Fields come from the last line read: folder, editor path, case flag; any flag but
-        ' "distinguish" leaves the box unchecked.
-        txtPath.Text = aryLine(0)
-        EditPath = aryLine(1)
-        If aryLine(2) = "distinguish" Then
-            chkDistinguish.Checked = True
+        ' On the first start there is no file yet; closing writes it.
+        If File.Exists(Application.StartupPath & "\GUIFind.ini") Then
+            Dim f As Integer = FreeFile()
+            FileOpen(f, Application.StartupPath & "\GUIFind.ini", OpenMode.Input)
+            Dim lineData As String
+            Dim aryLine As String()
+            Do Until EOF(1)
+                lineData = LineInput(f)
+                aryLine = Split(lineData, vbTab)
+            Loop
+            FileClose(1)
+            ' Fields come from the last line read: folder, editor path, case flag; any flag but
+            ' "distinguish" leaves the box unchecked.
+            txtPath.Text = aryLine(0)
+            EditPath = aryLine(1)
+            If aryLine(2) = "distinguish" Then
+                chkDistinguish.Checked = True
+            End If
         End If
 
         If Clipboard.GetText() <> "" Then
@@ -224,7 +228,13 @@ L1:
         Dim bln As Boolean
         Dim lf As System.Windows.Forms.ListViewItem
         Dim f As Integer = FreeFile()
-        FileOpen(f, aryPath(Index), OpenMode.Input)
+        ' A locked or unreadable file is skipped, so the search goes on with the next one.
+        Try
+            FileOpen(f, aryPath(Index), OpenMode.Input)
+        Catch
+            Index += 1
+            Exit Sub
+        End Try
         Dim i As Integer = 1
         Dim txt As String
 

@@ -96,7 +96,11 @@ Public Class JobTests
 
     <Fact>
     Public Sub SearchListsEveryLineInSubfoldersIgnoringCase()
-        Dim rows = Search("needle").Select(AddressOf Row)
+        ' A file another handle holds locked is skipped, and the search still ends.
+        Dim rows As IEnumerable(Of String)
+        Using locked As New FileStream(Path.Combine(Dir, "locked.txt"), FileMode.Create, FileAccess.Write, FileShare.None)
+            rows = Search("needle").Select(AddressOf Row).ToList()
+        End Using
         Assert.Equal({"a.txt|" & Path.Combine(Dir, "a.txt") & "|1|one Needle",
                       "a.txt|" & Path.Combine(Dir, "a.txt") & "|3|    needle tab",
                       "b.txt|" & Path.Combine(Dir, "sub", "b.txt") & "|1|NEEDLE"}, rows.OrderBy(Function(r) r))
@@ -170,6 +174,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub ClosingKeepsSettingsForNextStart()
+        File.Delete(Ini)
         Dim f = Shown()
         f.txtPath.Text = "kept"
         f.EditPath = "editor"
