@@ -189,10 +189,13 @@ Public Class JobTests
     Public Sub CommandLineFolderAndWordSearchOnShow()
         ' The real program with a folder and a word; the first row, double-clicked, opens the editor.
         Dim p = Process.Start(New ProcessStartInfo("mono", $"GUIFind.exe ""{Path.Combine(Dir, "sub")}"" needle") With {.WorkingDirectory = Application.StartupPath, .UseShellExecute = False})
+        ' It reads the clipboard this process may own, so the clicks come every 30 turns and the
+        ' turns between answer it.
+        Dim turn = 0
         Try
             WaitFor(Function()
-                        Process.Start("xdotool", "search --name ^GUIFind$ mousemove --window %1 100 100 click --repeat 2 1").WaitForExit()
-                        Threading.Thread.Sleep(300)
+                        turn += 1
+                        If turn Mod 30 = 0 Then Process.Start("xdotool", "search --name ^GUIFind$ mousemove --window %1 100 100 click --repeat 2 1").WaitForExit()
                         Return Opened() <> ""
                     End Function)
         Finally
