@@ -144,11 +144,11 @@ L1:
             FileOpen(f, Application.StartupPath & "\GUIFind.ini", OpenMode.Input)
             Dim lineData As String
             Dim aryLine As String()
-            Do Until EOF(1)
+            Do Until EOF(f)
                 lineData = LineInput(f)
                 aryLine = Split(lineData, vbTab)
             Loop
-            FileClose(1)
+            FileClose(f)
             ' Fields come from the last line read: folder, editor path, case flag; any flag but
             ' "distinguish" leaves the box unchecked.
             txtPath.Text = aryLine(0)
