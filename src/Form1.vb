@@ -164,14 +164,14 @@ L1:
 
         ' Index 0 is the program itself; 1 is the folder and 2 the word, and both override the ini
         ' and the clipboard.
-        Dim buf As String() = Environment.GetCommandLineArgs()
+        Dim args As String() = Environment.GetCommandLineArgs()
 
-        If UBound(buf) >= 1 Then
-            txtPath.Text = buf(1)
+        If UBound(args) >= 1 Then
+            txtPath.Text = args(1)
         End If
 
-        If UBound(buf) >= 2 Then
-            txtFind.Text = buf(2)
+        If UBound(args) >= 2 Then
+            txtFind.Text = args(2)
         End If
 
         lblWord.Text = "word"
@@ -189,7 +189,7 @@ L1:
 
         ' Searches on start only when the word came from the command line; the timer delays it
         ' until the form is shown.
-        If UBound(buf) >= 2 And txtPath.Text <> "" And txtFind.Text <> "" Then
+        If UBound(args) >= 2 And txtPath.Text <> "" And txtFind.Text <> "" Then
 
             tmrFormLoaded.Enabled = True
 
@@ -225,8 +225,8 @@ L1:
             Exit Sub
         End If
 
-        Dim bln As Boolean
-        Dim lf As System.Windows.Forms.ListViewItem
+        Dim found As Boolean
+        Dim item As System.Windows.Forms.ListViewItem
         Dim f As Integer = FreeFile()
         ' A locked or unreadable file is skipped, so the search goes on with the next one.
         Try
@@ -241,26 +241,26 @@ L1:
         Do Until EOF(f)
             txt = LineInput(f)
 
-            bln = False
+            found = False
             If chkDistinguish.Checked = True Then
                 If InStr(txt, txtFind.Text) > 0 Then
-                    bln = True
+                    found = True
                 End If
             Else
                 If InStr(UCase(txt), UCase(txtFind.Text)) > 0 Then
-                    bln = True
+                    found = True
                 End If
             End If
 
             'LISTVIEWに表示
-            If bln = True Then
-                lf = New ListViewItem
-                lf.Text = Dir(aryPath(Index))
-                lf.SubItems.Add(aryPath(Index))
+            If found = True Then
+                item = New ListViewItem
+                item.Text = Dir(aryPath(Index))
+                item.SubItems.Add(aryPath(Index))
                 ' Line numbers start at 1.
-                lf.SubItems.Add(i)
-                lf.SubItems.Add(Replace(txt, vbTab, "    "))
-                lv_List.Items.Add(lf)
+                item.SubItems.Add(i)
+                item.SubItems.Add(Replace(txt, vbTab, "    "))
+                lv_List.Items.Add(item)
             End If
 
             i += 1
